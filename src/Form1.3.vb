@@ -3,12 +3,6 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Start offsets, in a map's dataRaw, of two 16-byte picture tables read by DrawMap.
-    ''' </summary>
-    Private Const IMG_LOOKUP_LL As UInt32 = 0 + &H31E
-    Private Const IMG_LOOKUP_LH As UInt32 = 0 + &H30E
-
     Private Sub WriteFile(ByVal file_name As String)
 
         'this method rewrites the most up to date map file
@@ -78,7 +72,7 @@ Partial Public Class Form1
                 tempOffset = (newLength - oldLength)
 
                 For j = 0 To (tempTOC.Length - 1)
-                    If (tocArray(j).tocOffset > tempTOC(i).tocOffset) Then
+                    If (tocArray(j).tocOffset > tocArray(i).tocOffset) Then
                         tempTOC(j).tocOffset = tempTOC(j).tocOffset + tempOffset
                     End If
                 Next
@@ -204,12 +198,13 @@ Partial Public Class Form1
                 mobData(i).dataRaw(j + 32) = mobData(i).wallLook(j)
             Next
 
-            Dim pos As Integer
+            Dim pos As Integer = 47
             For j = 0 To (mobData(i).aryObject.Length - 1)
                 pos = (48 + j)
                 mobData(i).dataRaw(pos) = mobData(i).aryObject(j)
             Next
-            ' Moves pos past the last object byte so the terminator follows it.
+            ' Moves pos past the last object byte, or from 47 to 48 with no objects, so the terminator
+            ' follows it.
             pos = pos + 1
             For j = 0 To 3
                 mobData(i).dataRaw(pos) = &HFF

@@ -429,7 +429,7 @@ Partial Public Class Form1
             End With
             Me.Controls.Add(mapLabel(i))
             mapLabel(i).Visible = True
-            AddHandler mapLabel(i).Click, AddressOf LabelTextSet
+            AddHandler mapLabel(i).Click, AddressOf ClickMap
         Next
         cbDirection.SelectedIndex = 0
         ' LoadPics runs before BuildButtons, which reads pics(32) to pics(49).

@@ -1,10 +1,6 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    'BTNlookups
-    Const IMG_LOOKUP_LL As UInt32 = &H31E
-    Const IMG_LOOKUP_LH As UInt32 = &H30E
-
     Private Sub PopulateMOB()
         'Populates the .mob content. See notes regarding file contents.
         Dim i As UInt32, j As UInt32, k As UInt32, fileName As String = "MAZE0", mobName As String, doneMOB As Boolean = True, mobID As UInt16
@@ -445,7 +441,7 @@ Partial Public Class Form1
         DrawMap(selectedMap)
     End Sub
     Private Sub AddObject(mapNum As UInt32, ByVal item As Byte, ByVal objNum As Byte)
-        Dim i As UInt32, lenObject As UInt32 = mobData(mapNum - 1).aryObject.Length, replaceValue As Byte = 0
+        Dim i As Integer, lenObject As Integer = mobData(mapNum - 1).aryObject.Length, replaceValue As Byte = 0
         Dim y As Byte, x As Byte
         ' item is a cell 0..255. Item 35 gives x 3 and y 2, which are stored in that order.
         y = Convert.ToByte(Math.Floor(item / 16))
@@ -470,7 +466,7 @@ Partial Public Class Form1
         DrawMap(mapNum)
     End Sub
     Private Sub AddMonster(mapNum As UInt32, ByVal item As Byte, ByVal monNum As Byte)
-        Dim i As UInt32, lenMonster As UInt32 = mobData(mapNum - 1).aryMonster.Length, replaceValue As Byte = 0
+        Dim i As Integer, lenMonster As Integer = mobData(mapNum - 1).aryMonster.Length, replaceValue As Byte = 0
         Dim x As Byte, y As Byte
         y = Convert.ToByte(Math.Floor(item / 16))
         x = Convert.ToByte(item Mod 16)

@@ -7,11 +7,11 @@ Partial Public Class Form1
 
 #Region "Removing"
     Private Sub RemoveObject(ByVal mapNum As UInteger, ByVal item As Byte)
-        Dim i As UInteger
+        Dim i As Integer
         Dim objectCount As Byte
 
         'create a buffer variable
-        Dim buffer As UInteger
+        Dim buffer As Integer
         buffer = mobData(mapNum - 1).aryObject.Length
         objectCount = 0
 
@@ -63,11 +63,11 @@ Partial Public Class Form1
         DrawMap(mapNum)
     End Sub
     Private Sub RemoveMonster(ByVal mapNum As UInteger, ByVal item As Byte)
-        Dim i As UInteger
+        Dim i As Integer
         Dim monsterCount As Byte
 
         'create a buffer variable
-        Dim buffer As UInteger
+        Dim buffer As Integer
         buffer = mobData(mapNum - 1).aryMonster.Length
         monsterCount = 0
 
