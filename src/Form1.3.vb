@@ -19,7 +19,7 @@ Partial Public Class Form1
         Dim tocBuffer(0 To (tocArray.Length * 8) + 1) As Byte 'the toc declaration length includes the first two bytes that set the count
         Dim count As UInt16 'this is the count of tocArray() that gets written to the out stream -- the first 2 bytes
         Dim tempOffset As Integer
-        Dim posRaw As UInt32
+        Dim posRaw As Integer
         Dim bw As BinaryWriter
         Dim oneb() As Byte 'a byte array shared between the bit/byte converters
 

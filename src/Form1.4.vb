@@ -298,7 +298,6 @@ Partial Public Class Form1
                 .Top = tY
                 .TextAlign = btnInspector.TextAlign
                 .ImageAlign = btnInspector.ImageAlign
-                .ContextMenuStrip = contextTerrain
                 .Image = pics(i + 32)
             End With
             tpHL.Controls.Add(mapBox(i + 32))

@@ -280,10 +280,13 @@ Public Class EditorTests
 
     ''' <summary>Map 1's block loses its monsters (8 bytes shorter, and left with no objects),
     ''' map 3's gains an object and a monster: the written archive is the one built with those
-    ''' edits, index scrambled and later segments moved, and it loads again with every edit.</summary>
+    ''' edits, index scrambled, later segments moved and an empty segment kept empty, and it loads
+    ''' again with every edit.</summary>
     <Fact>
     Public Sub Save_WritesEveryEdit_MovesLaterSegments_AndLoadsAgain()
         Dim a As Archive = Archive.Standard()
+        a.Names.Insert(2, "EMPTY.BIN")
+        a.Segments.Insert(2, {})
         Dim path As String = a.Save()
         Using h As New Harness(path)
             h.SetField("glbFileName", path)
@@ -303,7 +306,7 @@ Public Class EditorTests
         End Using
         a.Segments(0)(10) = 3
         a.Segments(1) = Archive.MobBytes({}, {})
-        a.Segments(5) = Archive.MobBytes(Bytes(2, 1, 3, 1, 0, 4, 1, 3), Bytes(4, 3, 2, 0, 1, 4, 5, 0), Bytes(9, 9, 9, 9))
+        a.Segments(6) = Archive.MobBytes(Bytes(2, 1, 3, 1, 0, 4, 1, 3), Bytes(4, 3, 2, 0, 1, 4, 5, 0), Bytes(9, 9, 9, 9))
         Assert.Equal(a.Bytes(), File.ReadAllBytes(path))
         Using h As New Harness(path)
             Assert.Equal(3, CInt(h.Map(1).dataRaw(10)))
