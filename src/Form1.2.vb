@@ -26,6 +26,7 @@ Partial Public Class Form1
             ' failed read.
             LockForm()
             btnLoad.Enabled = True
+            If fsCb IsNot Nothing Then fsCb.Close()
             Return
         End Try
 

@@ -176,6 +176,8 @@ Partial Public Class Form1
             bw.Close()
             fs.Close()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         MessageBox.Show("Save Completed Successfully!", "Holy Crap, it worked!", MessageBoxButtons.OK)

@@ -167,7 +167,9 @@ Partial Public Class Form1
         startLookup = IMG_LOOKUP_LH
         If useLL = True Then startLookup = IMG_LOOKUP_LL
         ' With Yes, each cell pointing at slot i is moved to the image that slot held. This keeps
-        ' the picture once the lookup becomes identity below.
+        ' the picture once the lookup becomes identity below. Cells are matched by the slot they
+        ' held before any move, so a moved cell is not moved again by a later slot.
+        Dim oldLL() As Byte = mapData(selectedMap - 1).splitLL.Clone(), oldLH() As Byte = mapData(selectedMap - 1).splitLH.Clone()
         If keepExist = True Then
             If useLL = True Then
                 For i = 0 To 15
@@ -175,7 +177,7 @@ Partial Public Class Form1
                     newVal = mapData(selectedMap - 1).dataRaw(IMG_LOOKUP_LL + i)
                     If newVal <> Convert.ToByte(i) Then
                         For j = 0 To 255
-                            If mapData(selectedMap - 1).splitLL(j) = i Then
+                            If oldLL(j) = i Then
                                 mapData(selectedMap - 1).splitLL(j) = newVal
                                 UpdateBitsBytes(selectedMap - 1, j)
                             End If
@@ -187,7 +189,7 @@ Partial Public Class Form1
                     newVal = mapData(selectedMap - 1).dataRaw(IMG_LOOKUP_LH + i)
                     If newVal <> Convert.ToByte(i) Then
                         For j = 0 To 255
-                            If mapData(selectedMap - 1).splitLH(j) = i Then mapData(selectedMap - 1).splitLH(j) = newVal
+                            If oldLH(j) = i Then mapData(selectedMap - 1).splitLH(j) = newVal
                             UpdateBitsBytes(selectedMap - 1, j)
                         Next
                     End If
@@ -307,6 +309,7 @@ Partial Public Class Form1
                     End If
                 Next
             Next
+            img1.Dispose()
         End If
         'top overlay
         tByte = mapData(mapNum).dataHigh(pos)
@@ -318,6 +321,7 @@ Partial Public Class Form1
                     If pixColor <> Transparent Then newB.SetPixel(i, j, pixColor)
                 Next
             Next
+            img1.Dispose()
         End If
         ' Markers sit in the top 8 rows: rest restriction at x 0..7, monsters at 6..13, objects at
         ' 12..19. Each black backing overlaps the previous one's edge, so tiles must be at least

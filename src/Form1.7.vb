@@ -93,9 +93,7 @@ Partial Public Class Form1
                 tempArray(tempCnt) = mobData(mapNum - 1).aryMonster(i)
                 tempArray(tempCnt + 1) = mobData(mapNum - 1).aryMonster(i + 1)
                 tempArray(tempCnt + 2) = mobData(mapNum - 1).aryMonster(i + 2)
-                ' The fourth byte of every kept monster record is written as zero rather than
-                ' copied.
-                tempArray(tempCnt + 3) = &H0
+                tempArray(tempCnt + 3) = mobData(mapNum - 1).aryMonster(i + 3)
                 tempCnt += 4
             End If
         Next

@@ -743,7 +743,7 @@ Partial Class Form1
         '
         'cbShowMonsters
         '
-        Me.cbShowMonsters.Image = My.Resources.zz_NoRest
+        Me.cbShowMonsters.Image = My.Resources.zz_Monster
         Me.cbShowMonsters.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.cbShowMonsters.Location = New System.Drawing.Point(12, 338)
         Me.cbShowMonsters.Name = "cbShowMonsters"
@@ -754,7 +754,7 @@ Partial Class Form1
         '
         'cbShowRes
         '
-        Me.cbShowRes.Image = My.Resources.zz_Monster
+        Me.cbShowRes.Image = My.Resources.zz_NoRest
         Me.cbShowRes.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.cbShowRes.Location = New System.Drawing.Point(250, 337)
         Me.cbShowRes.Name = "cbShowRes"

@@ -212,6 +212,14 @@ Public Class EditorTests
             Assert.Equal(7, CInt(h.Map(1).dataRaw(782 + 4)))
             Assert.Same(pics(16 + 7), h.Box(16 + 4).Image)
             Assert.Equal(Pic(h, 16 + 7), Pixel(h.Cell(0).Image, 21, 17))
+            ' AutoMagic, keeping what cells show: cell 0 (ground slot 2, image 5) takes ground 5
+            ' once, though slot 5 holds image 9, then terrain 7; both tables count 0-15 again.
+            h.MenuPick(5, "ToolStripMenuItem10")
+            h.Click("btnFixLLLookup")
+            CType(h.Member("TabControl1"), TabControl).SelectedIndex = 1
+            h.Click("btnFixLLLookup")
+            Assert.Equal(&H75, CInt(h.Map(1).dataRaw(0)))
+            Assert.Equal(Enumerable.Range(0, 16).Concat(Enumerable.Range(0, 16)), CType(h.Map(1).dataRaw, Byte()).Skip(782).Take(32).Select(Function(b) CInt(b)))
         End Using
     End Sub
 
@@ -237,19 +245,27 @@ Public Class EditorTests
         End Using
     End Sub
 
+    ''' <summary>The monsters kept by a clear keep their fourth byte; a monster added to an
+    ''' empty list is its only record.</summary>
     <Fact>
     Public Sub Monsters_AtMostThreeOnACell_ClearMonsters_AndChangeAHeader()
-        Using h As New Harness(Archive.Standard().Save())
+        Dim a As Archive = Archive.Standard()
+        a.Segments(1) = Archive.MobBytes({}, {1, 2, 0, 5, 1, 2, 1, 0})
+        Using h As New Harness(a.Save())
             h.Pick(69 + 2)
             For i = 1 To 4
                 h.ClickCell(7)
             Next
-            Assert.Equal(Bytes(1, 2, 0, 0, 1, 2, 1, 0, 7, 0, 2, 0, 7, 0, 2, 0, 7, 0, 2, 0), CType(h.Mob(1).aryMonster, Byte()))
+            Assert.Equal(Bytes(1, 2, 0, 5, 1, 2, 1, 0, 7, 0, 2, 0, 7, 0, 2, 0, 7, 0, 2, 0), CType(h.Mob(1).aryMonster, Byte()))
             Assert.True(CBool(h.Map(1).hasMonsters(7)))
             h.Pick(69 + 16)
             h.ClickCell(7)
-            Assert.Equal(Bytes(1, 2, 0, 0, 1, 2, 1, 0), CType(h.Mob(1).aryMonster, Byte()))
+            Assert.Equal(Bytes(1, 2, 0, 5, 1, 2, 1, 0), CType(h.Mob(1).aryMonster, Byte()))
             Assert.False(CBool(h.Map(1).hasMonsters(7)))
+            h.ClickCell(33)
+            h.Pick(69 + 2)
+            h.ClickCell(7)
+            Assert.Equal(Bytes(7, 0, 2, 0), CType(h.Mob(1).aryMonster, Byte()))
             h.MenuPick(69 + 1, "tsmiM7")
             Assert.Equal(7, CInt(h.Mob(1).monLook(1)))
             Assert.Equal("01 Mad Dwarf", h.Box(69 + 1).Text)
