@@ -169,7 +169,7 @@ Partial Public Class Form1
         ' With Yes, each cell pointing at slot i is moved to the image that slot held. This keeps
         ' the picture once the lookup becomes identity below. Cells are matched by the slot they
         ' held before any move, so a moved cell is not moved again by a later slot.
-        Dim oldLL() As Byte = mapData(selectedMap - 1).splitLL.Clone(), oldLH() As Byte = mapData(selectedMap - 1).splitLH.Clone()
+        Dim oldSplit() As Byte = If(useLL, mapData(selectedMap - 1).splitLL, mapData(selectedMap - 1).splitLH).Clone()
         If keepExist = True Then
             If useLL = True Then
                 For i = 0 To 15
@@ -177,7 +177,7 @@ Partial Public Class Form1
                     newVal = mapData(selectedMap - 1).dataRaw(IMG_LOOKUP_LL + i)
                     If newVal <> Convert.ToByte(i) Then
                         For j = 0 To 255
-                            If oldLL(j) = i Then
+                            If oldSplit(j) = i Then
                                 mapData(selectedMap - 1).splitLL(j) = newVal
                                 UpdateBitsBytes(selectedMap - 1, j)
                             End If
@@ -189,7 +189,7 @@ Partial Public Class Form1
                     newVal = mapData(selectedMap - 1).dataRaw(IMG_LOOKUP_LH + i)
                     If newVal <> Convert.ToByte(i) Then
                         For j = 0 To 255
-                            If oldLH(j) = i Then mapData(selectedMap - 1).splitLH(j) = newVal
+                            If oldSplit(j) = i Then mapData(selectedMap - 1).splitLH(j) = newVal
                             UpdateBitsBytes(selectedMap - 1, j)
                         Next
                     End If
