@@ -25,7 +25,7 @@ Partial Public Class Form1
 
         ' Shifted offsets and new lengths go into this copy. tocArray keeps the loaded values,
         ' which the unchanged segments are still copied from.
-        Dim tempTOC(0 To (tocArray.Length - 1)) As TocArray
+        Dim tempTOC(0 To (tocArray.Length - 1)) As TocEntry
 
         For i = 0 To (tocArray.Length - 1)
             tempTOC(i).tocLength = tocArray(i).tocLength

@@ -122,7 +122,7 @@ Partial Public Class Form1
     ' The contents of the XEEN.cc file
     Private dataArray() As Byte
 
-    Private tocArray() As TocArray
+    Private tocArray() As TocEntry
 
     ' Hold the file ID, Offset in the file, and Length of
     ' every file in the toc array
