@@ -348,7 +348,7 @@ Partial Public Class Form1
                 .Left = tX
                 .Top = tY
                 .TextAlign = btnInspector.TextAlign
-                .ContextMenuStrip = contextObjetcs
+                .ContextMenuStrip = contextObjects
             End With
             tpObjects.Controls.Add(mapBox(i + 52))
             AddHandler mapBox(i + 52).Enter, AddressOf ClickBoxes
@@ -386,7 +386,7 @@ Partial Public Class Form1
                 .Left = tX
                 .Top = tY
                 .TextAlign = btnInspector.TextAlign
-                .ContextMenuStrip = contextMonsterD
+                .ContextMenuStrip = contextMonsters
             End With
             tpMonster.Controls.Add(mapBox(i + 69))
             AddHandler mapBox(i + 69).Enter, AddressOf ClickBoxes
@@ -450,28 +450,28 @@ Partial Public Class Form1
                 aItem.Text = monNameDark(i)
                 ' Each item's position in the menu equals the number in its name.
                 aItem.Name = "tsmiM" & i
-                contextMonsterD.Items.Add(aItem)
+                contextMonsters.Items.Add(aItem)
             Next
 
             For i As UInteger = 0 To objNameDark.Length - 1
                 Dim aItem As New ToolStripMenuItem
                 aItem.Text = objNameDark(i)
                 aItem.Name = "tsmiO" & i
-                contextObjetcs.Items.Add(aItem)
+                contextObjects.Items.Add(aItem)
             Next
         Else
             For i As UInteger = 0 To monNameClouds.Length - 1
                 Dim aItem As New ToolStripMenuItem
                 aItem.Text = monNameClouds(i)
                 aItem.Name = "tsmiM" & i
-                contextMonsterD.Items.Add(aItem)
+                contextMonsters.Items.Add(aItem)
             Next
 
             For i As UInteger = 0 To objNameClouds.Length - 1
                 Dim aItem As New ToolStripMenuItem
                 aItem.Text = objNameClouds(i)
                 aItem.Name = "tsmiO" & i
-                contextObjetcs.Items.Add(aItem)
+                contextObjects.Items.Add(aItem)
             Next
         End If
     End Sub

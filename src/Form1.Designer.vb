@@ -81,11 +81,11 @@ Partial Class Form1
         Me.tsmiT15 = New System.Windows.Forms.ToolStripMenuItem
         Me.cbDarkSide = New System.Windows.Forms.CheckBox
         Me.btnTemplate2 = New System.Windows.Forms.Button
-        Me.contextMonsterD = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.contextMonsters = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cbShowObjects = New System.Windows.Forms.CheckBox
         Me.cbShowMonsters = New System.Windows.Forms.CheckBox
         Me.cbShowRes = New System.Windows.Forms.CheckBox
-        Me.contextObjetcs = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.contextObjects = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.btnLoad = New System.Windows.Forms.Button
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
         Me.Label5 = New System.Windows.Forms.Label
@@ -725,10 +725,10 @@ Partial Class Form1
         Me.btnTemplate2.UseVisualStyleBackColor = True
         Me.btnTemplate2.Visible = False
         '
-        'contextMonsterD
+        'contextMonsters
         '
-        Me.contextMonsterD.Name = "contextMonsterD"
-        Me.contextMonsterD.Size = New System.Drawing.Size(61, 4)
+        Me.contextMonsters.Name = "contextMonsters"
+        Me.contextMonsters.Size = New System.Drawing.Size(61, 4)
         '
         'cbShowObjects
         '
@@ -763,10 +763,10 @@ Partial Class Form1
         Me.cbShowRes.Text = "Show No Sleep"
         Me.cbShowRes.UseVisualStyleBackColor = True
         '
-        'contextObjetcs
+        'contextObjects
         '
-        Me.contextObjetcs.Name = "contextObjetcs"
-        Me.contextObjetcs.Size = New System.Drawing.Size(61, 4)
+        Me.contextObjects.Name = "contextObjects"
+        Me.contextObjects.Size = New System.Drawing.Size(61, 4)
         '
         'btnLoad
         '

@@ -145,7 +145,7 @@ Partial Public Class Form1
         Return lenCrap
     End Function
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
-        WriteFile(glbFileName)
+        WriteFile(saveFileName)
     End Sub
 
     Private Sub btnFixLLLookup_Click(sender As Object, e As EventArgs) Handles btnFixLLLookup.Click
@@ -390,7 +390,7 @@ Partial Public Class Form1
         DrawMap(selectedMap)
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles btnAutoRest.Click
+    Private Sub btnAutoRest_Click(sender As Object, e As EventArgs) Handles btnAutoRest.Click
         Dim response As DialogResult = MessageBox.Show("Automatically add rest restriction to the default ground/terrain types (i.e. water, snow, woods, etc.)?", "AutoMagic Resting?", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If response = DialogResult.Yes Then
             Dim aryLL(15) As Byte, aryLH(15) As Byte, j As Integer, x As Byte, y As Byte
@@ -435,9 +435,9 @@ Partial Public Class Form1
         Next
         DrawMap(selectedMap)
     End Sub
-    Private Sub contextMonsterD_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles contextMonsterD.ItemClicked
+    Private Sub contextMonsters_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles contextMonsters.ItemClicked
         Dim xLoc As Byte, xVal As Byte
-        xLoc = Convert.ToByte(contextMonsterD.SourceControl.Name.Replace("btnMn", ""))
+        xLoc = Convert.ToByte(contextMonsters.SourceControl.Name.Replace("btnMn", ""))
         xVal = Convert.ToByte(Convert.ToInt16(e.ClickedItem.Name.Replace("tsmiM", "")))
         ' Value 0 is refused when IsDarkSide is set.
         If xVal = 0 And IsDarkSide = True Then Exit Sub

@@ -133,10 +133,10 @@ Partial Public Class Form1
         Next i
         DrawMap(selectedMap)
     End Sub
-    Private Sub contextObjetcs_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles contextObjetcs.ItemClicked
+    Private Sub contextObjects_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles contextObjects.ItemClicked
         ' Control names carry the numbers: btnOb12 gives square 12 and tsmiO5 gives look 5; a
         ' value above 255 throws.
-        Dim idItem As Byte = Convert.ToByte(contextObjetcs.SourceControl.Name.Replace("btnOb", ""))
+        Dim idItem As Byte = Convert.ToByte(contextObjects.SourceControl.Name.Replace("btnOb", ""))
         ' Both names are parsed before the "[??]" check, so even placeholder items need a numeric
         ' name.
         Dim objectNum As Byte = Convert.ToByte(Convert.ToInt16(e.ClickedItem.Name.Replace("tsmiO", "")))
@@ -167,10 +167,10 @@ Partial Public Class Form1
         ' A cancelled dialog changes nothing; once a file is chosen, the load button is disabled
         ' before ReadFile runs.
         If Not OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then Exit Sub
-        glbFileName = OpenFileDialog1.FileName
+        saveFileName = OpenFileDialog1.FileName
         btnLoad.Enabled = False
 
-        ReadFile(glbFileName)
+        ReadFile(saveFileName)
     End Sub
 
     ''' <summary>

@@ -7,7 +7,7 @@ Partial Public Class Form1
 
         'this method rewrites the most up to date map file
 
-        RebuildMonseterArray() 'set bytes from live data into the byte arrays used to write to file.
+        RebuildMobData() 'set bytes from live data into the byte arrays used to write to file.
 
         Dim foundTOCFileID As Boolean = False
         Dim foundMOBFileID As Boolean = False
@@ -187,7 +187,7 @@ Partial Public Class Form1
     ''' Serialises each MOB block: 16 object, 16 monster and 16 wall header bytes, then the object,
     ''' monster and wall records, each list ending in four 0xFF bytes.
     ''' </summary>
-    Private Sub RebuildMonseterArray()
+    Private Sub RebuildMobData()
 
         For i = 0 To mobData.Length - 1
             ' An upper bound of 59 plus the three list lengths gives a length of 60 plus those

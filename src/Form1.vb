@@ -107,19 +107,19 @@ Partial Public Class Form1
     Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents contextMonsterD As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents contextMonsters As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents cbShowObjects As System.Windows.Forms.CheckBox
     Friend WithEvents dgObjX As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents dgObjY As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents dgObjID As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents dgObjFront As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents cbDirection As System.Windows.Forms.ComboBox
-    Friend WithEvents contextObjetcs As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents contextObjects As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents btnLoad As System.Windows.Forms.Button
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents Label5 As System.Windows.Forms.Label
 
-    ' The contents of the XEEN.cc file
+    ' The contents of the open archive
     Private dataArray() As Byte
 
     Private tocArray() As TocEntry
@@ -197,7 +197,7 @@ Partial Public Class Form1
     ' Clouds object names
     Dim objNameClouds(120) As String
 
-    ' XeenData.glb filename
-    Private glbFileName As String
+    ' The path of the open archive, which Save writes back to
+    Private saveFileName As String
 
 End Class

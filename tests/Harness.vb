@@ -82,7 +82,7 @@ Public Class Harness
     End Sub
 
     Public Sub Click(control As String)
-        Invoke(If(control = "btnAutoRest", "Button2_Click", control & "_Click"), Member(control), EventArgs.Empty)
+        Invoke(control & "_Click", Member(control), EventArgs.Empty)
     End Sub
 
     Private Sub closer_Tick(sender As Object, e As EventArgs) Handles closer.Tick
