@@ -96,8 +96,8 @@ Partial Public Class Form1
     ''' selected map from the current checkbox states. selectedMap starts at 1, hence the - 1.
     ''' </summary>
     Private Sub RunCheckBoxes()
-        ' While running is True, checkbox changes leave the map bytes untouched.
-        If running Then
+        ' While settingFlags is True, checkbox changes leave the map bytes untouched.
+        If settingFlags Then
             Exit Sub
         End If
         ' Checkboxes 0 to 7 map one to one onto bits 0 to 7 of byte 779; checkbox 3 is bit 3,

@@ -68,23 +68,23 @@ Partial Public Class Form1
             For j = mobData(i).offsetMonster To mobData(i).offsetWall - 4 - 1
                 mobData(i).aryMonster(j - mobData(i).offsetMonster) = mobData(i).dataRaw(j)
             Next
-            Dim yLoc As Byte, xLoc As Byte
+            Dim xLoc As Byte, yLoc As Byte
             ' Stops at offsetWall - 8, the last record start before the marker. A record's first
             ' byte plus 16 times its second byte gives the cell, so bytes 3, 2 mark cell 35.
             ' Values of 16 or more lie off the grid and are ignored.
             For j = mobData(i).offsetMonster To mobData(i).offsetWall - 1 - 7 Step 4
-                yLoc = mobData(i).dataRaw(j)
-                xLoc = mobData(i).dataRaw(j + 1)
-                If yLoc < 16 And xLoc < 16 Then mapData(i).hasMonsters(yLoc + (xLoc * 16)) = True
+                xLoc = mobData(i).dataRaw(j)
+                yLoc = mobData(i).dataRaw(j + 1)
+                If xLoc < 16 And yLoc < 16 Then mapData(i).hasMonsters(xLoc + (yLoc * 16)) = True
             Next
             ReDim mobData(i).aryObject((mobData(i).offsetMonster - 48 - 4) - 1)  '(&H30 / 48)
             For j = 48 To mobData(i).offsetMonster - 4 - 1
                 mobData(i).aryObject(j - 48) = mobData(i).dataRaw(j)
             Next
             For j = &H30 To mobData(i).offsetMonster - 1 - 7 Step 4
-                yLoc = mobData(i).dataRaw(j)
-                xLoc = mobData(i).dataRaw(j + 1)
-                If yLoc < 16 And xLoc < 16 Then mapData(i).hasObjects(yLoc + (xLoc * 16)) = True
+                xLoc = mobData(i).dataRaw(j)
+                yLoc = mobData(i).dataRaw(j + 1)
+                If xLoc < 16 And yLoc < 16 Then mapData(i).hasObjects(xLoc + (yLoc * 16)) = True
             Next
             ' An upper bound of Length - offsetWall - 5 leaves out the trailing 4-byte marker.
             ReDim mobData(i).aryWall(mobData(i).dataRaw.Length - mobData(i).offsetWall - 5)
@@ -100,20 +100,19 @@ Partial Public Class Form1
     ''' be found.
     ''' </summary>
     Private Function NameHash(ByRef name As String) As UInt16
-        'based off of apparent length of the filename
         If String.IsNullOrEmpty(name) Then Return 0
         If name.Length < 1 Then Return 0
-        Dim c() As Char = name.ToCharArray, aryNonXor(c.Length - 1) As Byte, aryAryCrap() As Byte
-        Dim lenCrap As Integer, i As Integer, j As Integer, value As Integer, x As Integer, y As Integer
+        Dim c() As Char = name.ToCharArray, codes(c.Length - 1) As Byte, bits() As Byte
+        Dim hash As Integer, i As Integer, j As Integer, value As Integer, x As Integer, y As Integer
         For i = 0 To c.Length - 1
-            aryNonXor(i) = Asc(c(i))
+            codes(i) = Asc(c(i))
         Next
-        ReDim aryAryCrap(15)
-        lenCrap = 0
+        ReDim bits(15)
+        hash = 0
         For i = 0 To c.Length - 1
-            lenCrap += aryNonXor(i)
+            hash += codes(i)
             ' A single add is at most 255, so one subtraction keeps the total within 0..65535.
-            If lenCrap > &HFFFF Then lenCrap -= &H10000
+            If hash > &HFFFF Then hash -= &H10000
             value = 15 : x = 0 : y = 0
             Do
                 j = 2 ^ value
@@ -122,27 +121,27 @@ Partial Public Class Form1
                 If i <> (c.Length - 1) Then
                     ' The bit at position y, counted from the most significant, moves to y + 7
                     ' modulo 16, which is a right rotation by 7.
-                    x += 7     'IF Ends up being 16 it is more 0 based
+                    x += 7
                     If x > 15 Then x -= 16
                 End If
-                If lenCrap >= j Then
-                    aryAryCrap(x) = 1
-                    lenCrap -= j
+                If hash >= j Then
+                    bits(x) = 1
+                    hash -= j
                 Else
-                    aryAryCrap(x) = 0
+                    bits(x) = 0
                 End If
                 value -= 1
                 y = y + 1
             Loop While y <= 15
-            lenCrap = 0 : value = 15 : y = 0
+            hash = 0 : value = 15 : y = 0
             Do
-                lenCrap += (aryAryCrap(y) * (2 ^ value))
+                hash += (bits(y) * (2 ^ value))
                 value -= 1
                 y = y + 1
             Loop While y <= 15
         Next
-        If lenCrap > &HFFFF Then lenCrap -= &H10000
-        Return lenCrap
+        If hash > &HFFFF Then hash -= &H10000
+        Return hash
     End Function
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         WriteFile(saveFileName)
@@ -292,36 +291,36 @@ Partial Public Class Form1
         Static Transparent As Color = Color.FromArgb(255, 255, 0, 255)
         Static BG As Color = Color.Black
         ' mapNum is 1-based. These reads use mapNum - 1 before mapNum is decremented below.
-        Dim d As Byte = mapData(mapNum - 1).splitLL(pos), e As Byte = mapData(mapNum - 1).splitLH(pos)
+        Dim groundSlot As Byte = mapData(mapNum - 1).splitLL(pos), terrainSlot As Byte = mapData(mapNum - 1).splitLH(pos)
         mapNum -= 1
         'Main front and back pic
-        Dim newB As New Bitmap(pics(mapData(mapNum).dataRaw(IMG_LOOKUP_LL + d)))
-        Dim tByte As Byte = mapData(mapNum).dataRaw(IMG_LOOKUP_LH + e), img1 As Bitmap
+        Dim tile As New Bitmap(pics(mapData(mapNum).dataRaw(IMG_LOOKUP_LL + groundSlot)))
+        Dim tByte As Byte = mapData(mapNum).dataRaw(IMG_LOOKUP_LH + terrainSlot), overlay As Bitmap
         Dim i As Integer, j As Integer, pixColor As Color
         'middle overlay
         If (tByte <> 0 And tByte <> &HF) Then
-            img1 = New Bitmap(pics(tByte + &H10))
-            For j = 0 To img1.Height - 1
-                For i = 0 To img1.Width - 1
-                    pixColor = img1.GetPixel(i, j)
+            overlay = New Bitmap(pics(tByte + &H10))
+            For j = 0 To overlay.Height - 1
+                For i = 0 To overlay.Width - 1
+                    pixColor = overlay.GetPixel(i, j)
                     If pixColor <> Transparent Then
-                        newB.SetPixel(i, j, pixColor)
+                        tile.SetPixel(i, j, pixColor)
                     End If
                 Next
             Next
-            img1.Dispose()
+            overlay.Dispose()
         End If
         'top overlay
         tByte = mapData(mapNum).dataHigh(pos)
         If (tByte <> 0) Then
-            img1 = New Bitmap(pics(tByte + &H20))
-            For j = 0 To img1.Height - 1
-                For i = 0 To img1.Width - 1
-                    pixColor = img1.GetPixel(i, j)
-                    If pixColor <> Transparent Then newB.SetPixel(i, j, pixColor)
+            overlay = New Bitmap(pics(tByte + &H20))
+            For j = 0 To overlay.Height - 1
+                For i = 0 To overlay.Width - 1
+                    pixColor = overlay.GetPixel(i, j)
+                    If pixColor <> Transparent Then tile.SetPixel(i, j, pixColor)
                 Next
             Next
-            img1.Dispose()
+            overlay.Dispose()
         End If
         ' Markers sit in the top 8 rows: rest restriction at x 0..7, monsters at 6..13, objects at
         ' 12..19. Each black backing overlaps the previous one's edge, so tiles must be at least
@@ -332,12 +331,12 @@ Partial Public Class Form1
                 If BitLookup(tByte, &H6) = True Then
                     For i = 0 To 7
                         For j = 0 To 7
-                            newB.SetPixel(i, j, BG)
+                            tile.SetPixel(i, j, BG)
                         Next
                     Next
                     For i = 2 To 5
                         For j = 2 To 5
-                            newB.SetPixel(i, j, Color.Yellow)
+                            tile.SetPixel(i, j, Color.Yellow)
                         Next
                     Next
                 End If
@@ -347,12 +346,12 @@ Partial Public Class Form1
             If mapData(mapNum).hasMonsters(pos) = True Then
                 For i = &H6 To &HD
                     For j = 0 To 7
-                        newB.SetPixel(i, j, BG)
+                        tile.SetPixel(i, j, BG)
                     Next
                 Next
                 For i = 8 To &HB
                     For j = 2 To 5
-                        newB.SetPixel(i, j, Color.Red)
+                        tile.SetPixel(i, j, Color.Red)
                     Next
                 Next
             End If
@@ -361,18 +360,18 @@ Partial Public Class Form1
             If mapData(mapNum).hasObjects(pos) = True Then
                 For i = &HC To &H13
                     For j = 0 To 7
-                        newB.SetPixel(i, j, BG)
+                        tile.SetPixel(i, j, BG)
                     Next
                 Next
                 For i = &HE To &H11
                     For j = 2 To 5
-                        newB.SetPixel(i, j, Color.Green)
+                        tile.SetPixel(i, j, Color.Green)
                     Next
                 Next
             End If
         End If
-        mapData(mapNum).image(pos) = newB
-        newB = Nothing
+        mapData(mapNum).image(pos) = tile
+        tile = Nothing
     End Sub
     Private Sub cbShowRes_CheckedChanged(sender As Object, e As EventArgs) Handles cbShowRes.CheckedChanged
         Dim i As Integer, j As Integer
@@ -436,12 +435,12 @@ Partial Public Class Form1
         DrawMap(selectedMap)
     End Sub
     Private Sub contextMonsters_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles contextMonsters.ItemClicked
-        Dim xLoc As Byte, xVal As Byte
-        xLoc = Convert.ToByte(contextMonsters.SourceControl.Name.Replace("btnMn", ""))
-        xVal = Convert.ToByte(Convert.ToInt16(e.ClickedItem.Name.Replace("tsmiM", "")))
+        Dim slot As Byte, monNum As Byte
+        slot = Convert.ToByte(contextMonsters.SourceControl.Name.Replace("btnMn", ""))
+        monNum = Convert.ToByte(Convert.ToInt16(e.ClickedItem.Name.Replace("tsmiM", "")))
         ' Value 0 is refused when IsDarkSide is set.
-        If xVal = 0 And IsDarkSide = True Then Exit Sub
-        mobData(selectedMap - 1).monLook(xLoc) = xVal
+        If monNum = 0 And IsDarkSide = True Then Exit Sub
+        mobData(selectedMap - 1).monLook(slot) = monNum
         DrawMap(selectedMap)
     End Sub
     Private Sub AddObject(mapNum As UInt32, ByVal item As Byte, ByVal objNum As Byte)

@@ -537,35 +537,35 @@ Partial Public Class Form1
     Private Sub BuildOffsets()
         Dim i As Integer
         Dim ii As Integer
-        Dim run As Boolean
-        Dim j As String
+        Dim found As Boolean
+        Dim prefix As String
         ' Holds the 16-bit name hash compared against tocFileID.
-        Dim jj As UInt16
+        Dim hash As UInt16
 
-        j = "MAZE0"
-        run = True
+        prefix = "MAZE0"
+        found = True
         i = 0
 
         ' Probing starts at 1 and stops at the first number with no matching entry, so maze 0 is
         ' never looked up and a gap in numbering hides every later maze.
-        Do While run
-            run = False
+        Do While found
+            found = False
             i = i + 1
             ' From 100 on the fifth character becomes X so the name keeps its length: i = 99 gives
             ' "MAZE0099.DAT" and i = 100 gives "MAZEX100.DAT".
-            If i = 100 Then j = "MAZEX"
+            If i = 100 Then prefix = "MAZEX"
             ' Only the 16-bit hash of each name is compared with tocFileID, never the name itself.
-            jj = NameHash(j & Convert.ToString(i).PadLeft(3, "0"c) & ".DAT")
+            hash = NameHash(prefix & Convert.ToString(i).PadLeft(3, "0"c) & ".DAT")
             For ii = 0 To tocArray.Length - 1
                 ' The first entry with a matching hash wins; a later entry with the same hash is
                 ' ignored.
-                If tocArray(ii).tocFileID = jj Then
-                    run = True
+                If tocArray(ii).tocFileID = hash Then
+                    found = True
                     ' The three lists are appended together so that index k refers to the same
                     ' file in each; PopulateMaps relies on this pairing.
                     mazeLength.Add(tocArray(ii).tocLength)
                     mazeOffset.Add(tocArray(ii).tocOffset)
-                    mazeFileID.Add(jj)
+                    mazeFileID.Add(hash)
                     Exit For
                 End If
             Next

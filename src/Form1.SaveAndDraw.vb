@@ -9,8 +9,8 @@ Partial Public Class Form1
 
         RebuildMobData() 'set bytes from live data into the byte arrays used to write to file.
 
-        Dim foundTOCFileID As Boolean = False
-        Dim foundMOBFileID As Boolean = False
+        Dim isMap As Boolean = False
+        Dim isMob As Boolean = False
 
         Dim fs As FileStream
         Dim i As UInt32
@@ -21,7 +21,7 @@ Partial Public Class Form1
         Dim tempOffset As Integer
         Dim posRaw As Integer
         Dim bw As BinaryWriter
-        Dim oneb() As Byte 'a byte array shared between the bit/byte converters
+        Dim bytes() As Byte 'a byte array shared between the bit/byte converters
 
         ' Shifted offsets and new lengths go into this copy. tocArray keeps the loaded values,
         ' which the unchanged segments are still copied from.
@@ -33,28 +33,28 @@ Partial Public Class Form1
         Next
 
         For i = 0 To tocArray.Length - 1
-            foundTOCFileID = False
-            foundMOBFileID = False
+            isMap = False
+            isMob = False
             For j = 0 To (mazeFileID.Count - 1)
                 If (tocArray(i).tocFileID = mazeFileID(j)) Then
-                    foundTOCFileID = True
+                    isMap = True
                     Exit For
                 End If
             Next
 
-            If (foundTOCFileID = True) Then 'this means it is a map
+            If (isMap = True) Then 'this means it is a map
                 ' After Exit For, j is the matching position in mazeFileID, and mapData is indexed
                 ' the same way.
                 tempTOC(i).tocLength = mapData(j).dataRaw.Length()
             Else
                 For j = 0 To (mobData.Length - 1)
                     If (tocArray(i).tocFileID = mobData(j).FileID) Then
-                        foundMOBFileID = True
+                        isMob = True
                         Exit For
                     End If
                 Next
 
-                If (foundMOBFileID = True) Then
+                If (isMob = True) Then
                     tempTOC(i).tocLength = mobData(j).dataRaw.Length()
                 End If
 
@@ -80,28 +80,28 @@ Partial Public Class Form1
         Next
 
         count = tocArray.Length()
-        oneb = BitConverter.GetBytes(count)
+        bytes = BitConverter.GetBytes(count)
 
-        tocBuffer(0) = oneb(0)
-        tocBuffer(1) = oneb(1)
+        tocBuffer(0) = bytes(0)
+        tocBuffer(1) = bytes(1)
 
         For i = 0 To (tocArray.Length - 1)
 
             posRaw = 2 + (i * 8)
-            oneb = BitConverter.GetBytes(tocArray(i).tocFileID)
-            tocBuffer(posRaw) = oneb(0)
-            tocBuffer(posRaw + 1) = oneb(1)
+            bytes = BitConverter.GetBytes(tocArray(i).tocFileID)
+            tocBuffer(posRaw) = bytes(0)
+            tocBuffer(posRaw + 1) = bytes(1)
 
             ' Only the low three bytes of the offset and the low two of the length are stored, so
             ' offsets must stay below 16,777,216 and segments below 65,536 bytes.
-            oneb = BitConverter.GetBytes(tempTOC(i).tocOffset)
-            tocBuffer(posRaw + 2) = oneb(0)
-            tocBuffer(posRaw + 3) = oneb(1)
-            tocBuffer(posRaw + 4) = oneb(2)
+            bytes = BitConverter.GetBytes(tempTOC(i).tocOffset)
+            tocBuffer(posRaw + 2) = bytes(0)
+            tocBuffer(posRaw + 3) = bytes(1)
+            tocBuffer(posRaw + 4) = bytes(2)
 
-            oneb = BitConverter.GetBytes(tempTOC(i).tocLength)
-            tocBuffer(posRaw + 5) = oneb(0)
-            tocBuffer(posRaw + 6) = oneb(1)
+            bytes = BitConverter.GetBytes(tempTOC(i).tocLength)
+            tocBuffer(posRaw + 5) = bytes(0)
+            tocBuffer(posRaw + 6) = bytes(1)
 
             tocBuffer(posRaw + 7) = Convert.ToByte(0) 'padding at end of toc
         Next
@@ -133,37 +133,37 @@ Partial Public Class Form1
         ' Segments are written back to back in index order, so the shifted offsets only agree with
         ' the data if the index lists segments in the order they sit in the file.
         For i = 0 To (tempTOC.Length - 1)
-            foundTOCFileID = False
-            foundMOBFileID = False
+            isMap = False
+            isMob = False
             For j = 0 To (mazeFileID.Count - 1)
                 If (tocArray(i).tocFileID = mazeFileID(j)) Then
-                    foundTOCFileID = True
+                    isMap = True
                     Exit For
                 End If
             Next
 
-            If (foundTOCFileID = True) Then 'this means it is a map
+            If (isMap = True) Then 'this means it is a map
                 For posRaw = 0 To (mapData(j).dataRaw.Length - 1)
                     bw.Write(mapData(j).dataRaw(posRaw)) 'takes the bytes currently stored "live" in the "region" byte arrays and writes them to the file.
                 Next
             End If
 
-            If foundTOCFileID = False Then
+            If isMap = False Then
                 For j = 0 To mobData.Length - 1
                     If (tocArray(i).tocFileID = mobData(j).FileID) Then
-                        foundMOBFileID = True
+                        isMob = True
                         Exit For
                     End If
                 Next
 
-                If (foundMOBFileID = True) Then
+                If (isMob = True) Then
                     For posRaw = 0 To (mobData(j).dataRaw.Length - 1)
                         bw.Write(mobData(j).dataRaw(posRaw)) 'takes the bytes currently stored "live" in the "region" byte arrays and writes them to the file.
                     Next
                 End If
             End If
 
-            If ((foundTOCFileID = False) And (foundMOBFileID = False)) Then
+            If ((isMap = False) And (isMob = False)) Then
                 For posRaw = 0 To tocArray(i).tocLength - 1
                     ' Segments that are neither maps nor MOB data are copied from the loaded bytes
                     ' at their original offsets, so dataArray must still hold the file as read.
@@ -283,7 +283,7 @@ Partial Public Class Form1
         Next
 
         Dim bitCheck As Boolean
-        running = True
+        settingFlags = True
         For i = 0 To (FullMapFlags.Length - 1)
             FullMapFlags(i).Checked = False
         Next
@@ -313,7 +313,7 @@ Partial Public Class Form1
         ' set above.
         DrawMOB(mapNum)
 
-        running = False
+        settingFlags = False
 
     End Sub
 
@@ -437,7 +437,7 @@ Partial Public Class Form1
 
         Dim addrRaw As UInt32 'this is the pointer we use for the throwaway read. It loops every 8 bytes.
         Dim tempRaw As UInt32 'this is the temporary holder during decryption
-        Dim headOffset As UInt32 = 172 'we don't start the First File Header table until byte 172
+        Dim key As UInt32 = 172 'the key of the first index byte
         Dim offsByte(0 To 3) As Byte 'this is just another array to use with bitconverter
 
         offsByte(0) = 0
@@ -447,7 +447,7 @@ Partial Public Class Form1
 
         ReDim tocArray(0 To tocLength - 1) 'This value is not hard-coded b/c it can change.
 
-        'double nested loop (one level for toc-table and one level for bytes of each toc-table entry) used in decrypting the toc of the XeenMaps.map file.
+        'double nested loop (one level for toc-table and one level for bytes of each toc-table entry) used in decrypting the toc of the archive.
         For i As UInt32 = 0 To tocLength - 1
             For j = 0 To 7
                 addrRaw = (2 + (8 * i) + j) 'the multiplier 8 is the increase per toc-table entry
@@ -456,16 +456,16 @@ Partial Public Class Form1
                 ' Each index byte is bit-rotated, then a rolling key is added mod 256. The key
                 ' starts at 172 and grows by 103 per byte, so bytes 2, 3 and 4 use keys 172, 19
                 ' and 122.
-                tempRaw = (tempRaw + headOffset)
+                tempRaw = (tempRaw + key)
 
                 If (tempRaw > 255) Then
                     tempRaw = tempRaw - 256
                 End If
 
-                headOffset = (headOffset + 103)
+                key = (key + 103)
 
-                If (headOffset > 255) Then
-                    headOffset = (headOffset - 256)
+                If (key > 255) Then
+                    key = (key - 256)
                 End If
 
                 ' The index is decoded in place, so after loading, the first 2 + 8 × count bytes
@@ -495,75 +495,75 @@ Partial Public Class Form1
     ''' This is the inverse of the decode in ReadToc. The count at bytes 0–1 must still be plain
     ''' when this runs, and the buffer is encoded in place from index 2 on.
     ''' </summary>
-    Private Sub WriteToc(ByRef dataArray() As Byte)
+    Private Sub WriteToc(ByRef buffer() As Byte)
 
         'this reads the first two bytes of the buffer which identify the length of the "toc-table" system...
 
-        Dim tocLength As UInt32 = BitConverter.ToUInt16(dataArray, 0)
+        Dim tocLength As UInt32 = BitConverter.ToUInt16(buffer, 0)
         tocLength = tocLength * 8
         Dim tempRaw As UInt32 'this is the temporary holder during encryption
-        Dim headOffset As Integer = 172 'we don't start the First File Header table until byte 172
+        Dim key As Integer = 172 'the key of the first index byte
 
         ' Advances the key through all count × 8 bytes so it can be stepped back from the last
         ' byte to the first. With one entry, byte 9 gets key 125 (172 + 7 × 103 mod 256) and byte
         ' 2 gets 172, matching ReadToc.
         For i As Integer = 1 To tocLength
-            headOffset = headOffset + 103 'increases offset value by 103
-            If (headOffset > 255) Then
-                headOffset = headOffset - 256 '"rotates" the circle if the offset value is greater than 255
+            key = key + 103 'increases key by 103
+            If (key > 255) Then
+                key = key - 256 '"rotates" the circle if the key is greater than 255
             End If
         Next
 
         tocLength = (tocLength + 1)
         For i As Integer = tocLength To 2 Step -1
-            headOffset = (headOffset - 103) 'decrease offset value by 103
-            If (headOffset < 0) Then
-                headOffset = headOffset + 256 '"rotates" the circle if the offset value falls below 0
+            key = (key - 103) 'decrease key by 103
+            If (key < 0) Then
+                key = key + 256 '"rotates" the circle if the key falls below 0
             End If
 
             ' Adding 256 − key subtracts the key mod 256. When the key is 0 the sum reaches
             ' 256..511, and the single wrap below still brings it back into a byte.
-            tempRaw = (dataArray(i) + (256 - headOffset)) 'the offset times negative 1 is added back to the toc byte to get the original encrypted data at position...
+            tempRaw = (buffer(i) + (256 - key)) 'the key times negative 1 is added back to the toc byte to get the original encrypted data at position...
 
             If (tempRaw > 255) Then
                 tempRaw = tempRaw - 256 'subtracts off any values larger than 255
             End If
 
-            dataArray(i) = Convert.ToByte(tempRaw)
+            buffer(i) = Convert.ToByte(tempRaw)
             ' The key is removed before the bit rotation is undone, the reverse of the decode
             ' order.
-            dataArray(i) = TocDecBitShift(dataArray(i), True)
+            buffer(i) = TocDecBitShift(buffer(i), True)
 
         Next
 
     End Sub
 
     ''' <summary>
-    ''' Moves bit i of the input to bit OverwordToc(i). The decode table rotates left by two (0x01
+    ''' Moves bit i of the input to bit bitTarget(i). The decode table rotates left by two (0x01
     ''' becomes 0x04, 0x80 becomes 0x02). The encode table rotates right by two, so the two calls
     ''' undo each other.
     ''' </summary>
     Private Function TocDecBitShift(ByVal input As Byte, Optional ByVal enc As Boolean = False) As Byte
 
-        Static OverwordToc() As Byte = New Byte(0 To 7) {2, 3, 4, 5, 6, 7, 0, 1}
-        'this is the bit-shift value holder for decrypting XeenMaps.map file...
+        Static bitTarget() As Byte = New Byte(0 To 7) {2, 3, 4, 5, 6, 7, 0, 1}
+        'the bit each input bit moves to when decrypting the index
 
         If (enc = True) Then
-            OverwordToc = New Byte(0 To 7) {6, 7, 0, 1, 2, 3, 4, 5} 'makes sure the correct conversion scale is used if encrypting instead of decrypting bytes.
+            bitTarget = New Byte(0 To 7) {6, 7, 0, 1, 2, 3, 4, 5} 'makes sure the correct conversion scale is used if encrypting instead of decrypting bytes.
         End If
 
         Dim result As Byte = 0 'if result continues to say "0" then the shift does nothing. Result is a bucket containing the values returned at the end of the process.
 
         For i As Integer = 7 To 0 Step -1
             If (input >= (Math.Pow(2, i))) Then
-                result = result + (Math.Pow(2, OverwordToc(i)))
+                result = result + (Math.Pow(2, bitTarget(i)))
                 input = input - (Math.Pow(2, i))
             End If
         Next
 
         ' The table is Static, so it is put back to the decode order on every return. Otherwise
         ' one encode call would leave later decodes using the encode table.
-        OverwordToc = New Byte(0 To 7) {2, 3, 4, 5, 6, 7, 0, 1} 'resets the scale for the next time it is run.
+        bitTarget = New Byte(0 To 7) {2, 3, 4, 5, 6, 7, 0, 1} 'resets the scale for the next time it is run.
         Return result
 
     End Function

@@ -178,9 +178,9 @@ Partial Public Class Form1
     Private Const MAP_OUTDOOR As UInteger = 781
     Private Const MAZE_FLAGS As UInteger = 778
 
-    ' used to prevent flags from being written when the show res/mons
-    ' checkboxes are being set.
-    Dim running As Boolean = False
+    ' used to prevent flags from being written while DrawMap sets the
+    ' Full Map Flags checkboxes.
+    Dim settingFlags As Boolean = False
 
     ' Flag controls monster selection data array
     Private IsDarkSide As Boolean = False
