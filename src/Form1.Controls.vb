@@ -59,9 +59,9 @@ Partial Public Class Form1
             Case 0 'Ground Level
                 ' The tile's stored byte selects the menu entry by position, so menu order must
                 ' follow byte values. The first four characters of the entry text are dropped.
-                tbItem.Text &= ": " & contextGround.Items(mapData(selectedMap - 1).dataRaw(798 + selectedValue)).Text.Remove(0, 4)
+                tbItem.Text &= ": " & contextGround.Items(mapData(selectedMap - 1).dataRaw(IMG_LOOKUP_LL + selectedValue)).Text.Remove(0, 4)
             Case 1
-                tbItem.Text &= ": " & contextTerrain.Items(mapData(selectedMap - 1).dataRaw(782 + selectedValue)).Text.Remove(0, 4)
+                tbItem.Text &= ": " & contextTerrain.Items(mapData(selectedMap - 1).dataRaw(IMG_LOOKUP_LH + selectedValue)).Text.Remove(0, 4)
             Case 4
                 ' btnEx0 is the "Yes" button and btnEx1 the "No" button.
                 If selectedValue = 0 Then
@@ -124,16 +124,16 @@ Partial Public Class Form1
         Next
         ' Checkbox 10 is bit 6 (64) of byte 781; the other bits of that byte are kept.
         If FullMapFlags(10).Checked Then
-            If BitLookup(mapData(selectedMap - 1).dataRaw(781), 6) Then
+            If BitLookup(mapData(selectedMap - 1).dataRaw(MAP_OUTDOOR), 6) Then
                 ' do nothing
             Else
                 ' Turn ON!
-                mapData(selectedMap - 1).dataRaw(781) += 64
+                mapData(selectedMap - 1).dataRaw(MAP_OUTDOOR) += 64
             End If
         Else
-            If BitLookup(mapData(selectedMap - 1).dataRaw(781), 6) Then
+            If BitLookup(mapData(selectedMap - 1).dataRaw(MAP_OUTDOOR), 6) Then
                 ' Turn Off!
-                mapData(selectedMap - 1).dataRaw(781) -= 64
+                mapData(selectedMap - 1).dataRaw(MAP_OUTDOOR) -= 64
             Else
                 ' Doo nothing
             End If
@@ -142,16 +142,16 @@ Partial Public Class Form1
         ' Checkbox 9 is bit 7 (128) and checkbox 8 is bit 6 (64) of byte 778; the other bits of
         ' that byte are kept.
         If FullMapFlags(9).Checked Then
-            If BitLookup(mapData(selectedMap - 1).dataRaw(778), 7) Then
+            If BitLookup(mapData(selectedMap - 1).dataRaw(MAZE_FLAGS), 7) Then
                 ' do nothing
             Else
                 ' Turn ON!
-                mapData(selectedMap - 1).dataRaw(778) += 128
+                mapData(selectedMap - 1).dataRaw(MAZE_FLAGS) += 128
             End If
         Else
-            If BitLookup(mapData(selectedMap - 1).dataRaw(778), 7) Then
+            If BitLookup(mapData(selectedMap - 1).dataRaw(MAZE_FLAGS), 7) Then
                 ' Turn Off!
-                mapData(selectedMap - 1).dataRaw(778) -= 128
+                mapData(selectedMap - 1).dataRaw(MAZE_FLAGS) -= 128
             Else
                 ' Doo nothing
             End If
@@ -159,16 +159,16 @@ Partial Public Class Form1
 
         ' No Etherealizing
         If FullMapFlags(8).Checked Then
-            If BitLookup(mapData(selectedMap - 1).dataRaw(778), 6) Then
+            If BitLookup(mapData(selectedMap - 1).dataRaw(MAZE_FLAGS), 6) Then
                 ' do nothing
             Else
                 ' Turn ON!
-                mapData(selectedMap - 1).dataRaw(778) += 64
+                mapData(selectedMap - 1).dataRaw(MAZE_FLAGS) += 64
             End If
         Else
-            If BitLookup(mapData(selectedMap - 1).dataRaw(778), 6) Then
+            If BitLookup(mapData(selectedMap - 1).dataRaw(MAZE_FLAGS), 6) Then
                 ' Turn Off!
-                mapData(selectedMap - 1).dataRaw(778) -= 64
+                mapData(selectedMap - 1).dataRaw(MAZE_FLAGS) -= 64
             Else
                 ' Doo nothing
             End If

@@ -492,13 +492,13 @@ Partial Public Class Form1
 
             ' Bit 7 of byte 781 is read as the outdoor flag and bit 6 as the dark flag, so every
             ' map must be at least 782 bytes long.
-            If BitLookup(mapData(i).dataRaw(781), 7) Then
+            If BitLookup(mapData(i).dataRaw(MAP_OUTDOOR), 7) Then
                 mapData(i).outdoor = True
             Else
                 mapData(i).outdoor = False
             End If
 
-            If BitLookup(mapData(i).dataRaw(781), 6) Then
+            If BitLookup(mapData(i).dataRaw(MAP_OUTDOOR), 6) Then
                 mapData(i).darkNScary = True
             Else
                 mapData(i).darkNScary = False

@@ -290,15 +290,15 @@ Partial Public Class Form1
 
         ' Checkbox mapping: bit 6 of byte 781 goes to box 10, bits 7 and 6 of byte 778 to boxes 9
         ' and 8, and the eight bits of byte 779 to boxes 0–7.
-        bitCheck = BitLookup(mapData(mapNum - 1).dataRaw(781), 6)
+        bitCheck = BitLookup(mapData(mapNum - 1).dataRaw(MAP_OUTDOOR), 6)
         If (bitCheck = True) Then
             FullMapFlags(10).Checked = True
         End If
-        bitCheck = BitLookup(mapData(mapNum - 1).dataRaw(778), 7)
+        bitCheck = BitLookup(mapData(mapNum - 1).dataRaw(MAZE_FLAGS), 7)
         If (bitCheck = True) Then
             FullMapFlags(9).Checked = True
         End If
-        bitCheck = BitLookup(mapData(mapNum - 1).dataRaw(778), 6)
+        bitCheck = BitLookup(mapData(mapNum - 1).dataRaw(MAZE_FLAGS), 6)
         If (bitCheck = True) Then
             FullMapFlags(8).Checked = True
         End If
