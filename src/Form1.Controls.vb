@@ -1,12 +1,6 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region "Variables & Types"
-
-    ' Important variables
-
-#End Region
-
 #Region "Basic Functions"
 
     Private Sub ClickBoxes(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -172,9 +172,8 @@ Partial Public Class Form1
         If keepExist = True Then
             If useLL = True Then
                 For i = 0 To 15
-                    If i = &HC Then i = i
                     newVal = mapData(selectedMap - 1).dataRaw(IMG_LOOKUP_LL + i)
-                    If newVal <> Convert.ToByte(i) Then
+                    If newVal <> i Then
                         For j = 0 To 255
                             If oldSplit(j) = i Then
                                 mapData(selectedMap - 1).splitLL(j) = newVal
@@ -186,7 +185,7 @@ Partial Public Class Form1
             Else
                 For i = 0 To 15
                     newVal = mapData(selectedMap - 1).dataRaw(IMG_LOOKUP_LH + i)
-                    If newVal <> Convert.ToByte(i) Then
+                    If newVal <> i Then
                         For j = 0 To 255
                             If oldSplit(j) = i Then mapData(selectedMap - 1).splitLH(j) = newVal
                             UpdateBitsBytes(selectedMap - 1, j)
@@ -245,7 +244,7 @@ Partial Public Class Form1
         Dim x As Byte, value As Byte
         x = Convert.ToByte(contextGround.SourceControl.Name.Replace("btnLL", ""))
         ' Ground menu items are numbered from 1, hence the - 1.
-        value = Convert.ToByte(Convert.ToInt16(e.ClickedItem.Name.Replace("ToolStripMenuItem", "")) - 1)
+        value = Convert.ToByte(e.ClickedItem.Name.Replace("ToolStripMenuItem", "")) - 1
         UpdateBtnImage(x, value)
     End Sub
     Private Sub UpdateBtnImage(btnNum As Byte, item As Byte)
@@ -268,14 +267,14 @@ Partial Public Class Form1
     End Sub
     Private Sub contextTerrain_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles contextTerrain.ItemClicked
         'terrain lists 79xx - 94xx
-        UpdateBtnImage(Convert.ToByte(contextTerrain.SourceControl.Name.Replace("btnLH", "")) + 16, Convert.ToByte(Convert.ToInt16(e.ClickedItem.Name.Replace("tsmiT", ""))))
+        UpdateBtnImage(Convert.ToByte(contextTerrain.SourceControl.Name.Replace("btnLH", "")) + 16, Convert.ToByte(e.ClickedItem.Name.Replace("tsmiT", "")))
     End Sub
     ''' <summary>
     ''' Returns whether bit pos (0 = least significant) of input is set, after stripping the higher
     ''' bits. &amp;H44 with pos 6 gives True, and with pos 5 gives False.
     ''' </summary>
     Private Function BitLookup(input As Byte, pos As Byte) As Boolean
-        Dim tByte As Integer = 7, result As Boolean = False
+        Dim tByte As Integer = 7
         Do
             If pos = tByte Then
                 If input >= 2 ^ tByte Then Return True
@@ -284,7 +283,7 @@ Partial Public Class Form1
             End If
             tByte -= 1
         Loop While tByte >= 0
-        Return result
+        Return False
     End Function
     Private Sub OverlayImage(mapNum As UInt32, pos As Byte)
         'takes two images and puts one on top of the other
@@ -371,7 +370,6 @@ Partial Public Class Form1
             End If
         End If
         mapData(mapNum).image(pos) = tile
-        tile = Nothing
     End Sub
     Private Sub cbShowRes_CheckedChanged(sender As Object, e As EventArgs) Handles cbShowRes.CheckedChanged
         Dim i As Integer, j As Integer
@@ -437,7 +435,7 @@ Partial Public Class Form1
     Private Sub contextMonsters_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles contextMonsters.ItemClicked
         Dim slot As Byte, monNum As Byte
         slot = Convert.ToByte(contextMonsters.SourceControl.Name.Replace("btnMn", ""))
-        monNum = Convert.ToByte(Convert.ToInt16(e.ClickedItem.Name.Replace("tsmiM", "")))
+        monNum = Convert.ToByte(e.ClickedItem.Name.Replace("tsmiM", ""))
         ' Value 0 is refused when IsDarkSide is set.
         If monNum = 0 And IsDarkSide = True Then Exit Sub
         mobData(selectedMap - 1).monLook(slot) = monNum

@@ -1,5 +1,3 @@
-Imports System.Drawing.Imaging
-Imports System.Drawing.Drawing2D
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
@@ -14,7 +12,6 @@ Partial Public Class Form1
             fsCb = New System.IO.FileStream(file_name, _
                       IO.FileMode.Open, IO.FileAccess.Read)
             brCB = New System.IO.BinaryReader(fsCb)
-            ReDim dataArray(brCB.BaseStream.Length - 1)
             ' The entire file is read in a single call. Length is a Long while ReadBytes takes an
             ' Integer, so a file too large for an Integer fails the conversion and lands in the
             ' Catch below.

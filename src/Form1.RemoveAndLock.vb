@@ -1,10 +1,6 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    'Project information
-
-    'GUI tools
-
 #Region "Removing"
     Private Sub RemoveObject(ByVal mapNum As UInteger, ByVal item As Byte)
         Dim i As Integer
@@ -139,7 +135,7 @@ Partial Public Class Form1
         Dim idItem As Byte = Convert.ToByte(contextObjects.SourceControl.Name.Replace("btnOb", ""))
         ' Both names are parsed before the "[??]" check, so even placeholder items need a numeric
         ' name.
-        Dim objectNum As Byte = Convert.ToByte(Convert.ToInt16(e.ClickedItem.Name.Replace("tsmiO", "")))
+        Dim objectNum As Byte = Convert.ToByte(e.ClickedItem.Name.Replace("tsmiO", ""))
 
         'Basic error checking
         If e.ClickedItem.Text = "[??]" Then Exit Sub

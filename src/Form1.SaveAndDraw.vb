@@ -103,7 +103,7 @@ Partial Public Class Form1
             tocBuffer(posRaw + 5) = bytes(0)
             tocBuffer(posRaw + 6) = bytes(1)
 
-            tocBuffer(posRaw + 7) = Convert.ToByte(0) 'padding at end of toc
+            tocBuffer(posRaw + 7) = 0 'padding at end of toc
         Next
 
         ' Encodes the finished buffer in place. It must come after every entry is filled, because
@@ -282,7 +282,6 @@ Partial Public Class Form1
             mapBox(i + 16).Image = pics(16 + mapData(mapNum - 1).dataRaw(i + IMG_LOOKUP_LH))
         Next
 
-        Dim bitCheck As Boolean
         settingFlags = True
         For i = 0 To (FullMapFlags.Length - 1)
             FullMapFlags(i).Checked = False
@@ -290,16 +289,13 @@ Partial Public Class Form1
 
         ' Checkbox mapping: bit 6 of byte 781 goes to box 10, bits 7 and 6 of byte 778 to boxes 9
         ' and 8, and the eight bits of byte 779 to boxes 0–7.
-        bitCheck = BitLookup(mapData(mapNum - 1).dataRaw(MAP_OUTDOOR), 6)
-        If (bitCheck = True) Then
+        If BitLookup(mapData(mapNum - 1).dataRaw(MAP_OUTDOOR), 6) Then
             FullMapFlags(10).Checked = True
         End If
-        bitCheck = BitLookup(mapData(mapNum - 1).dataRaw(MAZE_FLAGS), 7)
-        If (bitCheck = True) Then
+        If BitLookup(mapData(mapNum - 1).dataRaw(MAZE_FLAGS), 7) Then
             FullMapFlags(9).Checked = True
         End If
-        bitCheck = BitLookup(mapData(mapNum - 1).dataRaw(MAZE_FLAGS), 6)
-        If (bitCheck = True) Then
+        If BitLookup(mapData(mapNum - 1).dataRaw(MAZE_FLAGS), 6) Then
             FullMapFlags(8).Checked = True
         End If
 
@@ -439,11 +435,6 @@ Partial Public Class Form1
         Dim tempRaw As UInt32 'this is the temporary holder during decryption
         Dim key As UInt32 = 172 'the key of the first index byte
         Dim offsByte(0 To 3) As Byte 'this is just another array to use with bitconverter
-
-        offsByte(0) = 0
-        offsByte(1) = 0
-        offsByte(2) = 0
-        offsByte(3) = 0
 
         ReDim tocArray(0 To tocLength - 1) 'This value is not hard-coded b/c it can change.
 
