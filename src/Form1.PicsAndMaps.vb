@@ -8,8 +8,8 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Fills fixed slots: pics 0 to 49, Dark Side monsters 0 to 94, Clouds monsters 0 to 89, Dark
-    ''' Side objects 0 to 67 and Clouds objects 0 to 120. Each array must already be sized to at
-    ''' least these bounds, as the fields are declared without a size.
+    ''' Side objects 0 to 67 and Clouds objects 0 to 120. The fields are declared with these
+    ''' bounds.
     ''' </summary>
     Private Sub LoadPics()
         pics(0) = My.Resources.L00

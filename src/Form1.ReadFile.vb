@@ -6,7 +6,7 @@ Partial Public Class Form1
     ''' reading fails, the error is shown, the form is locked and nothing is parsed.
     ''' </summary>
     Private Sub ReadFile(ByVal file_name As String)
-        Dim fsCb As System.IO.FileStream
+        Dim fsCb As System.IO.FileStream = Nothing
         Dim brCB As System.IO.BinaryReader
         Try
             fsCb = New System.IO.FileStream(file_name, _

@@ -139,7 +139,7 @@ Partial Public Class Form1
 
     Private mobData() As MOBFile
 
-    ' One for each map
+    ' One for each cell of the 16x16 grid
     Private mapLabel(255) As Label
     ''' <summary>
     ''' As with mapLabel, the number is the last index, not the count: mapBox holds 86 buttons (0 to
@@ -148,11 +148,8 @@ Partial Public Class Form1
     Private mapBox(85) As Button
     Private FullMapFlags(10) As CheckBox
 
-    ' The current map number
-    Private currentMap As Integer
-
-    ' The currently selected ground object - 
-    ' this is the key used into the Descriptions database.
+    ' The value of the selected palette button: a ground or terrain slot,
+    ' a minimap image, Yes/No for resting, or an object or monster header.
     Private selectedValue As Integer = -1
     ''' <summary>
     ''' Both selection fields start at -1 to mark that nothing has been chosen yet. Check for it
@@ -160,8 +157,8 @@ Partial Public Class Form1
     ''' </summary>
     Private selectedCategory As Integer = -1
     ''' <summary>
-    ''' Unlike the two fields above, this starts at 0, so its default cannot be told apart from a
-    ''' choice of index 0.
+    ''' Unlike the two fields above, this starts at 0. Map numbers start at 1, so 0 means that no
+    ''' map has been drawn yet.
     ''' </summary>
     Private selectedMap As Integer
 

@@ -4,21 +4,18 @@
 ''' </summary>
 Structure MOBFile
     Public FileID As UInt16
-    ''' <summary>
-    ''' A stored value of 2 gives 2*81+1 = 163.
-    ''' </summary>
-    Public FileLength As UInt16  'real value = FileLength*81+1, big endian
+    Public FileLength As UInt16  'the length in bytes, from the index
     Public FileOffset As UInt32
 
     Public dataRaw() As Byte
 
-    'header: 110 bytes
+    'where the monster and wall lists start in dataRaw
     Public offsetMonster As UInt16
     Public offsetWall As UInt16
 
-    'Array: 84 bytes
+    'Array: 16 bytes
     Public objectLook() As Byte
-    'Array: 8 bytes
+    'Array: 16 bytes
     Public monLook() As Byte
     'Array: 16 bytes
     Public wallLook() As Byte

@@ -1,12 +1,12 @@
 Structure MapFile
-    Public dataRaw() As Byte '4096 bytes
+    Public dataRaw() As Byte 'the whole segment, at least 814 bytes
     Public dataHigh() As Byte
     Public dataLow() As Byte
 
-    '512 bytes
+    '256 bytes, one per cell
     Public dataExt() As Byte
 
-    '1024 bytes
+    '256 bytes each, one nibble per cell
     Public splitLL() As Byte
     Public splitLH() As Byte
     Public splitHL() As Byte
