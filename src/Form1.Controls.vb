@@ -326,8 +326,6 @@ Partial Public Class Form1
         mapBox(51).Text = "No"
 
         'btnOb*
-        tY = 19
-        tX = 87
         tX = 6
         tY = 6
         bSize.Width = btnTemplate2.Width

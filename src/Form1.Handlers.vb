@@ -101,7 +101,6 @@ Partial Public Class Form1
     ''' </summary>
     Private Function NameHash(ByRef name As String) As UInt16
         If String.IsNullOrEmpty(name) Then Return 0
-        If name.Length < 1 Then Return 0
         Dim c() As Char = name.ToCharArray, codes(c.Length - 1) As Byte, bits() As Byte
         Dim hash As Integer, i As Integer, j As Integer, value As Integer, x As Integer, y As Integer
         For i = 0 To c.Length - 1
@@ -442,7 +441,7 @@ Partial Public Class Form1
         DrawMap(selectedMap)
     End Sub
     Private Sub AddObject(mapNum As UInt32, ByVal item As Byte, ByVal objNum As Byte)
-        Dim i As Integer, lenObject As Integer = mobData(mapNum - 1).aryObject.Length, replaceValue As Byte = 0
+        Dim i As Integer, lenObject As Integer = mobData(mapNum - 1).aryObject.Length, matches As Byte = 0
         Dim y As Byte, x As Byte
         ' item is a cell 0..255. Item 35 gives x 3 and y 2, which are stored in that order.
         y = Convert.ToByte(Math.Floor(item / 16))
@@ -451,8 +450,8 @@ Partial Public Class Form1
             ' A cell that already holds an object is left as it is, so each cell keeps at most one
             ' object record.
             If mobData(mapNum - 1).aryObject(i) = x And mobData(mapNum - 1).aryObject(i + 1) = y Then     'if match
-                replaceValue += 1
-                If replaceValue > 0 Then Exit Sub
+                matches += 1
+                If matches > 0 Then Exit Sub
             End If
         Next
         ReDim Preserve mobData(mapNum - 1).aryObject(lenObject + 3)
@@ -467,15 +466,15 @@ Partial Public Class Form1
         DrawMap(mapNum)
     End Sub
     Private Sub AddMonster(mapNum As UInt32, ByVal item As Byte, ByVal monNum As Byte)
-        Dim i As Integer, lenMonster As Integer = mobData(mapNum - 1).aryMonster.Length, replaceValue As Byte = 0
+        Dim i As Integer, lenMonster As Integer = mobData(mapNum - 1).aryMonster.Length, matches As Byte = 0
         Dim x As Byte, y As Byte
         y = Convert.ToByte(Math.Floor(item / 16))
         x = Convert.ToByte(item Mod 16)
         For i = 0 To lenMonster - 1 Step 4
             If mobData(mapNum - 1).aryMonster(i) = x And mobData(mapNum - 1).aryMonster(i + 1) = y Then     'if match
-                replaceValue += 1
+                matches += 1
                 ' A cell may hold up to three monster records, and a fourth request is dropped.
-                If replaceValue >= 3 Then Exit Sub
+                If matches >= 3 Then Exit Sub
             End If
         Next
         ReDim Preserve mobData(mapNum - 1).aryMonster(lenMonster + 3)

@@ -6,9 +6,8 @@ Partial Public Class Form1
         Dim i As Integer
         Dim objectCount As Byte
 
-        'create a buffer variable
-        Dim buffer As Integer
-        buffer = mobData(mapNum - 1).aryObject.Length
+        Dim lenObject As Integer
+        lenObject = mobData(mapNum - 1).aryObject.Length
         objectCount = 0
 
 
@@ -18,22 +17,20 @@ Partial Public Class Form1
         Dim itemLow As Byte = Convert.ToByte(item Mod 16)
 
         'Do a verification read-thru
-        For i = 0 To buffer - 1 Step 4
+        For i = 0 To lenObject - 1 Step 4
             ' Each record is 4 bytes and only its first two identify the square, so every record
             ' on that square is counted.
             If ((mobData(mapNum - 1).aryObject(i) = itemLow) And (mobData(mapNum - 1).aryObject(i + 1) = itemHigh)) Then
                 objectCount += 1
-                'The value is 255, so there's no more room in the array.... Quit
-                If objectCount = 0 Then Exit Sub
             End If
         Next
 
         'Prepare a temporary array to remove the selected item
-        Dim tempArray(buffer - 1 - 4 * objectCount) As Byte
+        Dim tempArray(lenObject - 1 - 4 * objectCount) As Byte
         Dim tempCnt As UInteger = 0 'start with no objects
         ' The second pass keeps the non-matching records in their original order, packed from the
         ' start of tempArray.
-        For i = 0 To buffer - 1 Step 4
+        For i = 0 To lenObject - 1 Step 4
             'Temporary array
             If Not (mobData(mapNum - 1).aryObject(i) = itemLow) Or Not (mobData(mapNum - 1).aryObject(i + 1) = itemHigh) Then
                 'Not equal
@@ -62,27 +59,24 @@ Partial Public Class Form1
         Dim i As Integer
         Dim monsterCount As Byte
 
-        'create a buffer variable
-        Dim buffer As Integer
-        buffer = mobData(mapNum - 1).aryMonster.Length
+        Dim lenMonster As Integer
+        lenMonster = mobData(mapNum - 1).aryMonster.Length
         monsterCount = 0
 
         Dim itemHigh As Byte = Convert.ToByte(Math.Floor(item / 16))
         Dim itemLow As Byte = Convert.ToByte(item Mod 16)
 
         'Do a verification read-thru
-        For i = 0 To buffer - 1 Step 4
+        For i = 0 To lenMonster - 1 Step 4
             If ((mobData(mapNum - 1).aryMonster(i) = itemLow) And (mobData(mapNum - 1).aryMonster(i + 1) = itemHigh)) Then
                 monsterCount += 1
-                'The value is 255, so there's no more room in the array.... Quit
-                If monsterCount = 0 Then Exit Sub
             End If
         Next
 
         'Prepare a temporary array to remove the selected item
-        Dim tempArray(buffer - 1 - 4 * monsterCount) As Byte
+        Dim tempArray(lenMonster - 1 - 4 * monsterCount) As Byte
         Dim tempCnt As UInteger = 0
-        For i = 0 To buffer - 1 Step 4
+        For i = 0 To lenMonster - 1 Step 4
             'Temporary array
             If Not (mobData(mapNum - 1).aryMonster(i) = itemLow) Or Not (mobData(mapNum - 1).aryMonster(i + 1) = itemHigh) Then
                 'Not equal
