@@ -10,8 +10,8 @@ Partial Public Class Form1
         selectedCategory = -1
         ' Categories List
         ' 0 = Ground
-        ' 1 = Walls
-        ' 2 = ExtraData
+        ' 1 = Terrain
+        ' 2 = Minimap objects
         ' 4 = Resting allowed?
         ' 5 = Objects
         ' 6 = Monster
