@@ -240,11 +240,11 @@ Partial Public Class Form1
         DrawMap(selectedMap)
     End Sub
     Private Sub contextGround_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles contextGround.ItemClicked
-        Dim x As Byte, value As Byte
-        x = Convert.ToByte(contextGround.SourceControl.Name.Replace("btnLL", ""))
+        Dim btnNum As Byte, value As Byte
+        btnNum = Convert.ToByte(contextGround.SourceControl.Name.Replace("btnLL", ""))
         ' Ground menu items are numbered from 1, hence the - 1.
         value = Convert.ToByte(e.ClickedItem.Name.Replace("ToolStripMenuItem", "")) - 1
-        UpdateBtnImage(x, value)
+        UpdateBtnImage(btnNum, value)
     End Sub
     Private Sub UpdateBtnImage(btnNum As Byte, item As Byte)
         ' Buttons 0..15 edit the ground table. Buttons 16..31 edit the terrain table at btnNum -
